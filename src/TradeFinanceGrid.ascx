@@ -1,4 +1,4 @@
-<%@ Control Language="vb" AutoEventWireup="false" CodeFile="TradeFinanceGrid.ascx.vb" Inherits="UserControls_TradeFinanceGrid" %>
+<%@ Control Language="vb" AutoEventWireup="false" CodeBehind="TradeFinanceGrid.ascx.vb" Inherits="UserControls_TradeFinanceGrid" %>
 
 <script>
     $(function() {
