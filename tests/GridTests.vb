@@ -14,6 +14,10 @@ Public Class GridTests
         Return Client.PostAsync(Example, form).Result.Content.ReadAsStringAsync().Result
     End Function
 
+    Private Shared Function LcNumbers(ByVal html As String) As IEnumerable(Of String)
+        Return Regex.Matches(html, ">(LC\d+)<").Select(Function(m) m.Groups(1).Value)
+    End Function
+
     <Fact>
     Public Sub ListsTheAccountsLettersTenToAPage()
         Dim html = Client.GetStringAsync(Example).Result
@@ -22,13 +26,13 @@ Public Class GridTests
         Assert.Contains("<td align=""left"">1002</td><td align=""left"">Open</td><td align=""left"">03/01/2026</td>", html)
         Assert.Contains("Steel &lt;grade A&gt; bars", html)
         Dim exports = Client.GetStringAsync(Site & "?account=1&status=Open&import=0").Result
-        Assert.Equal({"LC13", "LC14"}, Regex.Matches(exports, ">(LC\d+)<").Select(Function(m) m.Groups(1).Value))
+        Assert.Equal({"LC13", "LC14"}, LcNumbers(exports))
     End Sub
 
     <Fact>
     Public Sub PagerShowsTheRemainingLetters()
         Dim html = PostBack("Page$2")
-        Assert.Equal({"LC11", "LC12"}, Regex.Matches(html, ">(LC\d+)<").Select(Function(m) m.Groups(1).Value))
+        Assert.Equal({"LC11", "LC12"}, LcNumbers(html))
     End Sub
 
     <Fact>
