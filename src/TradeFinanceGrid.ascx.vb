@@ -1,7 +1,6 @@
 Imports System.Data
 Imports System
 Imports System.Web
-Imports System.Text
 Imports AdDataAccessComponent
 Imports System.Web.UI.WebControls
 
@@ -82,8 +81,6 @@ Partial Class UserControls_TradeFinanceGrid
         Dim dt As DataSet
         Dim opt As New AdDataAccessOptions()
         Dim ht As New Dictionary(Of String, Object)
-        dt = New DataSet()
-        Dim sBuddy As New StringBuilder()
 
         opt.StoredProcedureName = "pr_hd_lc_GetLcList"
         opt.StoredProcedureParamList = ht
