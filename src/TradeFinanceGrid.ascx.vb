@@ -78,26 +78,26 @@ Partial Class UserControls_TradeFinanceGrid
     ''' This procedure binds grid with data.
     ''' </summary>
     Public Sub LoadOngoingTasks()
-        Dim dt As DataSet
+        Dim ds As DataSet
         Dim opt As New AdDataAccessOptions()
-        Dim ht As New Dictionary(Of String, Object)
+        Dim paramList As New Dictionary(Of String, Object)
 
         opt.StoredProcedureName = "pr_hd_lc_GetLcList"
-        opt.StoredProcedureParamList = ht
+        opt.StoredProcedureParamList = paramList
 
-        ht.Add("@AccountId", Session("HelpDesk_AccountId"))
-        ht.Add("@LCStatus", LCStatus)
-        ht.Add("@isImport", IsImport)
+        paramList.Add("@AccountId", Session("HelpDesk_AccountId"))
+        paramList.Add("@LCStatus", LCStatus)
+        paramList.Add("@isImport", IsImport)
         opt.ConnectionInfo = New AdConnectionInfo(Pelravia.Bank.SessionHelper.BranchConnectionStringName)
-        dt = AdDataAccessComponent.Execute(opt)
+        ds = AdDataAccessComponent.Execute(opt)
 
 
-        uxLCTaskGrid.DataSource = dt
+        uxLCTaskGrid.DataSource = ds
         uxLCTaskGrid.DataBind()
 
         ' Keeps the result table in view state so paging can rebind without running the stored
         ' procedure again.
-        ViewState.Add("SearchDataTable", dt.Tables(0))
+        ViewState.Add("SearchDataTable", ds.Tables(0))
 
     End Sub
 
