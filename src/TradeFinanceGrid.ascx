@@ -15,7 +15,7 @@
         <asp:TemplateField>
             <ItemTemplate>
                 <a href="#">
-                    <asp:Label ID="Label11" CssClass="lc_link" runat="server" Text='<%# Bind("LCID") %>'></asp:Label>
+                    <asp:Label ID="uxLCIDLabel" CssClass="lc_link" runat="server" Text='<%# Bind("LCID") %>'></asp:Label>
                 </a>
                 
             </ItemTemplate>
